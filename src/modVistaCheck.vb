@@ -477,7 +477,7 @@ Module modVistaCheck
                 If V_MMEDDRV And Processor.Count = 1 Then
                     SysLine = AddItem(SysLine, ICON.BAD)
                     MSLONG = DynStrings(8) & vbNewLine & vbNewLine
-                ElseIf V_MMEDDRV And Processor.Count > 1 And Processor(i).Name.Contains("Pentium 4") Then
+                ElseIf V_MMEDDRV And Processor.Count > 1 And Processor(i).Name.Contains("Pentium(R) 4") Then
                     SysLine = AddItem(SysLine, ICON.BAD)
                     MSLONG = DynStrings(8) & vbNewLine & vbNewLine
                 Else

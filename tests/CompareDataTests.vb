@@ -93,13 +93,20 @@ Public Class CompareDataTests
     End Sub
 
     <Fact>
-    Public Sub CpuRules_SlowSingleCore()
+    Public Sub CpuRules_SlowAndHyperThreadedPentium4()
         AddGoodHardware()
         Processor.Clear()
         Processor.Add(New CPU With {.Name = "AMD Duron", .Speed = 600, .ProcessorID = "1"})
         Dim Rows() As String = CompareRows(OSV.BASIC)
         Assert.Contains("element_schlecht"">AMD Duron, 600 MHz, jednordzeniowy", Rows(0))
         Assert.Contains("wolniejszy niż 800 MHz", Window.lblBeschreibung.Text)
+
+        Processor.Clear()
+        Processor.Add(New CPU With {.Name = "Intel(R) Pentium(R) 4 CPU 3.00GHz", .Speed = 3000, .ProcessorID = "000F00040003"})
+        Processor.Add(New CPU With {.Name = "Intel(R) Pentium(R) 4 CPU 3.00GHz", .Speed = 3000, .ProcessorID = "000F00040003"})
+        Rows = CompareRows(OSV.BUSINESS)
+        Assert.Contains("element_schlecht"">Intel(R) Pentium(R) 4 CPU 3.00GHz, 3000 MHz, dwurdzeniowy", Rows(0))
+        Assert.Contains("Procesor jednordzeniowy jest zbyt słaby", Window.lblBeschreibung.Text)
     End Sub
 
     <Fact>
