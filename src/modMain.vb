@@ -16,8 +16,7 @@ Module modMain
     Public DynStrings As New List(Of String)
     Public MsgBoxStrings As New List(Of String)
     ''' <summary>
-    ''' Fills the three string lists and the frmMain texts from the chosen language file. ENGLISH
-    ''' has no branch, so LngFile keeps whatever value it already had.
+    ''' Fills the three string lists and the frmMain texts from the chosen language file.
     ''' </summary>
     Public Sub LoadLanguage()
         Dim ML As New clsMLng()
@@ -32,6 +31,8 @@ Module modMain
         ' aufzurufende Sprachdatei
         If Language = LNG.GERMAN Then
             LngFile = "data\german.lng"
+        ElseIf Language = LNG.ENGLISH Then
+            LngFile = "data\english.lng"
         ElseIf Language = LNG.ITALIAN Then
             LngFile = "data\italian.lng"
 

@@ -70,4 +70,37 @@ Public Class WindowTests
             Environment.SetEnvironmentVariable("PATH", OldPath)
         End Try
     End Sub
+
+    <Fact>
+    Public Sub German_FillsTheWindowAndAddsThePriceLinkColumn()
+        Dim Window As frmMain = ShowMainWindow(LNG.GERMAN)
+        Assert.Equal("Ist Ihr PC bereit für Windows Vista?", Window.Label17.Text)
+        Assert.Equal("Ergebnis", Window.Label7.Text)
+        Assert.True(Window.PictureBox11.Visible)
+
+        Click(Window.PictureBox11)
+
+        Dim Report As String = File.ReadAllText(ReportFile)
+        Assert.Contains("<span class=""beschriftung"">Anforderung</span>", Report)
+        Assert.Contains("<td colspan=""4"" class=""linie"">", Report)
+        Assert.DoesNotContain("colspan=""3""", Report)
+        Assert.Contains("title=""Preisvergleich""", Report)
+        Assert.Contains("Windows Vista Home Basic", Window.lblBeschreibung.Text)
+    End Sub
+
+    <Fact>
+    Public Sub English_FillsTheWindowAndTheReportHeadings()
+        Dim Window As frmMain = ShowMainWindow(LNG.ENGLISH)
+        Assert.Equal("Is your PC ready for Windows Vista?", Window.Label17.Text)
+        Assert.Equal("Result", Window.Label7.Text)
+        Assert.Equal("Error", MsgBoxStrings(0))
+
+        Click(Window.PictureBox11)
+
+        Dim Report As String = File.ReadAllText(ReportFile)
+        Assert.Contains("<span class=""beschriftung"">Your system</span>", Report)
+        Assert.Contains("<span class=""beschriftung"">Processor</span>", Report)
+        Assert.DoesNotContain("class=""preisvergleich""", Report)
+        Assert.Matches("^(Your computer meets|Recommendations for)", Window.lblBeschreibung.Text)
+    End Sub
 End Class
