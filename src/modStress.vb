@@ -1,13 +1,14 @@
 Module modStress
     ''' <summary>
-    ''' Averages each inner pixel with its eight neighbours and writes the result into the same
-    ''' bitmap.
+    ''' Averages each inner pixel with its eight neighbours, writes the result into a copy and
+    ''' hands the copy back through Image.
     ''' </summary>
     Public Sub SmoothImage(ByRef Image As Bitmap)
         Dim marginY As Integer = 1
         Dim marginX As Integer = 1
         Dim y, x As Integer
         Dim red, green, blue As Integer
+        Dim Smoothed As New Bitmap(Image)
         With Image
 
             ' The one-pixel margin keeps every neighbour inside the bitmap. Border pixels stay
@@ -22,11 +23,12 @@ Module modStress
                     red = Math.Min(Math.Max(red, 0), 255)
                     green = Math.Min(Math.Max(green, 0), 255)
                     blue = Math.Min(Math.Max(blue, 0), 255)
-                    Image.SetPixel(x, y, Color.FromArgb(red, green, blue))
+                    Smoothed.SetPixel(x, y, Color.FromArgb(red, green, blue))
                 Next x
             Next y
 
         End With
+        Image = Smoothed
     End Sub
 
 End Module

@@ -192,9 +192,9 @@ Module modVistaCheck
             For Each WmiObject In QueryCollection
                 myProcessor = New CPU
                 myProcessor.Name = WmiObject("Name").ToString()
-                ' This is a lower-case substring match, so any name containing "core(tm) 2" is
+                ' This is a lower-case substring match, so any name containing "core(tm)2" is
                 ' flagged.
-                If LCase(myProcessor.Name).Contains("core(tm) 2") Then
+                If LCase(myProcessor.Name).Contains("core(tm)2") Then
                     myProcessor.IsCore2Duo = True
                 End If
                 ' CurrentClockSpeed is in MHz, the same unit as V_MS.

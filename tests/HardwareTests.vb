@@ -27,6 +27,15 @@ Public Class HardwareTests
     End Sub
 
     <Fact>
+    Public Sub GetProcessor_FlagsACore2DuoListedOnce()
+        ShowMainWindow(LNG.POLISH)
+        ReadHardware("core2")
+
+        Assert.True(Processor.Single().IsCore2Duo)
+        Assert.Contains("E6600  @ 2.40GHz, 2400 MHz, dwurdzeniowy", CompareRows(OSV.BASIC)(0))
+    End Sub
+
+    <Fact>
     Public Sub GetLine_FillsValuesBreaksLinesAndFallsBack()
         Dim ML As New clsMLng With {.Pfad = Application.StartupPath & "\data\polish.lng", .Sektion = "Dynamic", .DefaultString = "-", .LineBreak = "\n"}
 

@@ -32,6 +32,27 @@ Public Class WindowTests
     End Sub
 
     <Fact>
+    Public Sub SmoothImage_AveragesTheOriginalPixelsIntoACopy()
+        Dim Original As New Bitmap(5, 5)
+        For y As Integer = 0 To 4
+            For x As Integer = 0 To 4
+                Original.SetPixel(x, y, If(x = 2 And y = 2, Color.White, Color.Black))
+            Next
+        Next
+        Dim Image As Bitmap = Original
+
+        SmoothImage(Image)
+
+        Assert.NotSame(Original, Image)
+        For y As Integer = 0 To 4
+            For x As Integer = 0 To 4
+                Dim Inner As Boolean = x >= 1 And x <= 3 And y >= 1 And y <= 3
+                Assert.Equal(If(Inner, 28, 0), CInt(Image.GetPixel(x, y).G))
+            Next
+        Next
+    End Sub
+
+    <Fact>
     Public Sub EditionChoice_ChangesTheNameAndOnceReadTheReport()
         Dim Window As frmMain = ShowMainWindow(LNG.POLISH)
 
