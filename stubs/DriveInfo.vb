@@ -14,10 +14,12 @@ Namespace DriveInfo
         Public Function GetInfo() As DRVINF()
             Dim rows As Dictionary(Of String, String) = ParseFields(ReadText(HwPath("proc/sys/dev/cdrom/info")), ":"c)
             Dim names() As String = Columns(rows, "drive name")
+            Dim writers() As String = Columns(rows, "Can write DVD-R")
+            Dim readers() As String = Columns(rows, "Can read DVD")
             Dim drives(names.Length - 1) As DRVINF
             For i As Integer = 0 To names.Length - 1
-                drives(i).WRITE_DVDR = Columns(rows, "Can write DVD-R")(i) = "1"
-                drives(i).READ_DVDR = Columns(rows, "Can read DVD")(i) = "1"
+                drives(i).WRITE_DVDR = writers(i) = "1"
+                drives(i).READ_DVDR = readers(i) = "1"
                 Dim device As String = HwPath("sys/block/" & names(i) & "/device/")
                 drives(i).DRIVE_VENDOR = ReadText(device & "vendor")
                 drives(i).DRIVE_PRODUCT = ReadText(device & "model")

@@ -25,7 +25,7 @@ Namespace System.Management
         Private ReadOnly m_ClassName As String
 
         Public Sub New(ByVal queryString As String)
-            m_ClassName = queryString.Trim().Substring(queryString.Trim().LastIndexOf(" "c) + 1)
+            m_ClassName = queryString.Trim().Split(" "c).Last()
         End Sub
 
         Public Function [Get]() As ManagementObjectCollection
@@ -64,11 +64,12 @@ Namespace System.Management
                 ' No device: loop, ram, zram. SCSI type 5: an optical drive, not a disk.
                 If Not Directory.Exists(Path.Combine(disk, "device")) OrElse ReadText(Path.Combine(disk, "device/type")) = "5" Then Continue For
                 Dim busPath As String = ResolvedPath(disk)
-                Dim drive As New ManagementObject
-                drive("InterfaceType") = If(busPath.Contains("/usb"), "USB", If(busPath.Contains("/ata"), "IDE", "SCSI"))
+                Dim bus As String = If(busPath.Contains("/usb"), "USB", If(busPath.Contains("/ata"), "IDE", "SCSI"))
                 Dim caption As String = ReadText(Path.Combine(disk, "device/model"))
                 If caption = "" Then caption = Path.GetFileName(disk)
-                drive("Caption") = If(drive("InterfaceType") = "USB", caption & " USB Device", caption)
+                Dim drive As New ManagementObject
+                drive("InterfaceType") = bus
+                drive("Caption") = If(bus = "USB", caption & " USB Device", caption)
                 drive("Size") = CLng(Val(ReadText(Path.Combine(disk, "size")))) * 512
                 result.Add(drive)
             Next
