@@ -474,7 +474,7 @@ Module modVistaCheck
                 End If
 
                 'Special case: On a single-core system with Business or higher, this is Critical!
-                If V_MMEDDRV And Processor.Count = 1 Then
+                If V_MMEDDRV And Processor.Count = 1 And Not Processor(i).IsCore2Duo Then
                     SysLine = AddItem(SysLine, ICON.BAD)
                     MSLONG = DynStrings(8) & vbNewLine & vbNewLine
                 ElseIf V_MMEDDRV And Processor.Count > 1 And Processor(i).Name.Contains("Pentium(R) 4") Then
@@ -838,6 +838,7 @@ Module modVistaCheck
         Catch ex As Exception
             'Just in case...
             File.WriteAllText(My.Application.Info.DirectoryPath & "\error", ex.Message)
+            MsgBox(ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, MsgBoxStrings(0))
 
         End Try
 

@@ -33,6 +33,8 @@ Public Class HardwareTests
 
         Assert.True(Processor.Single().IsCore2Duo)
         Assert.Contains("E6600  @ 2.40GHz, 2400 MHz, dwurdzeniowy", CompareRows(OSV.BASIC)(0))
+        ' Listed once, but dual-core: not critical on Business.
+        Assert.Contains("element_gut"">Intel(R) Core(TM)2", CompareRows(OSV.BUSINESS)(0))
     End Sub
 
     <Fact>
