@@ -1,5 +1,4 @@
 Imports System.IO
-Imports HelperLib.Languages
 Imports System.Net.NetworkInformation
 Imports System.Text
 Imports System.Management
@@ -93,7 +92,7 @@ Module modVistaCheck
 
             Dim WmlQuery As New System.Management.ManagementObjectSearcher("Select * from Win32_DiskDrive")
             Dim QueryCollection As Management.ManagementObjectCollection = WmlQuery.Get()
-            Dim WmiObject As Management.ManagementObject = New Management.ManagementObject
+            Dim WmiObject As Management.ManagementObject
             Dim myHDD As HDD
 
             For Each WmiObject In QueryCollection
@@ -128,7 +127,7 @@ Module modVistaCheck
             'Start WMI
             Dim WmlQuery As New System.Management.ManagementObjectSearcher("Select * from Win32_VideoController")
             Dim QueryCollection As Management.ManagementObjectCollection = WmlQuery.Get()
-            Dim WmiObject As Management.ManagementObject = New Management.ManagementObject
+            Dim WmiObject As Management.ManagementObject
             Dim myGPU As GPU
             Dim Counter As Integer = 0
 
@@ -186,7 +185,7 @@ Module modVistaCheck
             'Start WMI
             Dim WmlQuery As New System.Management.ManagementObjectSearcher("Select * from Win32_Processor")
             Dim QueryCollection As Management.ManagementObjectCollection = WmlQuery.Get()
-            Dim WmiObject As Management.ManagementObject = New Management.ManagementObject
+            Dim WmiObject As Management.ManagementObject
             Dim myProcessor As CPU
 
             For Each WmiObject In QueryCollection
@@ -283,7 +282,7 @@ Module modVistaCheck
             'Start WMI
             Dim WmlQuery As New System.Management.ManagementObjectSearcher("Select * from Win32_SoundDevice")
             Dim QueryCollection As Management.ManagementObjectCollection = WmlQuery.Get()
-            Dim WmiObject As Management.ManagementObject = New Management.ManagementObject
+            Dim WmiObject As Management.ManagementObject
             Dim mySound As SPU
 
             For Each WmiObject In QueryCollection
@@ -333,10 +332,8 @@ Module modVistaCheck
 
             ' The template resource supplies the page head and opening body; the closing tags are
             ' appended at the end.
-            HTMLOut.Append(My.Resources.html.ToString())
+            HTMLOut.Append(My.Resources.html)
 
-
-            Dim BreakNow As Boolean = True
 
             'Requirements shown to the User (differ by edition)
             Dim MSASK As String = "" 'Processor
