@@ -90,8 +90,8 @@ Module modVistaCheck
             'Clear List
             HardDisk.Clear()
 
-            Dim WmlQuery As New System.Management.ManagementObjectSearcher("Select * from Win32_DiskDrive")
-            Dim QueryCollection As Management.ManagementObjectCollection = WmlQuery.Get()
+            Dim WmiQuery As New System.Management.ManagementObjectSearcher("Select * from Win32_DiskDrive")
+            Dim QueryCollection As Management.ManagementObjectCollection = WmiQuery.Get()
             Dim WmiObject As Management.ManagementObject
             Dim myHDD As HDD
 
@@ -125,8 +125,8 @@ Module modVistaCheck
 
 
             'Start WMI
-            Dim WmlQuery As New System.Management.ManagementObjectSearcher("Select * from Win32_VideoController")
-            Dim QueryCollection As Management.ManagementObjectCollection = WmlQuery.Get()
+            Dim WmiQuery As New System.Management.ManagementObjectSearcher("Select * from Win32_VideoController")
+            Dim QueryCollection As Management.ManagementObjectCollection = WmiQuery.Get()
             Dim WmiObject As Management.ManagementObject
             Dim myGPU As GPU
             Dim Counter As Integer = 0
@@ -183,8 +183,8 @@ Module modVistaCheck
             Processor.Clear()
 
             'Start WMI
-            Dim WmlQuery As New System.Management.ManagementObjectSearcher("Select * from Win32_Processor")
-            Dim QueryCollection As Management.ManagementObjectCollection = WmlQuery.Get()
+            Dim WmiQuery As New System.Management.ManagementObjectSearcher("Select * from Win32_Processor")
+            Dim QueryCollection As Management.ManagementObjectCollection = WmiQuery.Get()
             Dim WmiObject As Management.ManagementObject
             Dim myProcessor As CPU
 
@@ -280,8 +280,8 @@ Module modVistaCheck
             SoundCard.Clear()
 
             'Start WMI
-            Dim WmlQuery As New System.Management.ManagementObjectSearcher("Select * from Win32_SoundDevice")
-            Dim QueryCollection As Management.ManagementObjectCollection = WmlQuery.Get()
+            Dim WmiQuery As New System.Management.ManagementObjectSearcher("Select * from Win32_SoundDevice")
+            Dim QueryCollection As Management.ManagementObjectCollection = WmiQuery.Get()
             Dim WmiObject As Management.ManagementObject
             Dim mySound As SPU
 
@@ -343,105 +343,105 @@ Module modVistaCheck
             Dim CDASK As String = "" 'Optical Drive
             Dim SIASK As String = "" 'Sound Interface
             Dim MMASK As String = "" 'Multimedia
-            Dim NBASK As String = "" 'Graphic Memory
+            Dim VRAMASK As String = "" 'Graphic Memory
 
             'The Longtext is shown at the beginning!
             Dim Longtext As String = ""
 
             'Requirement values
             Dim V_MS As Integer 'CPU speed in MHz
-            Dim V_RAM As Integer 'Graphic memory in MB
+            Dim V_VRAM As Integer 'Graphic memory in MB
             Dim V_HDD As Long 'HDD size in bytes
-            Dim V_NET As Integer 'RAM in MB
+            Dim V_RAM As Integer 'RAM in MB
             Dim V_OLAUFW As Boolean 'DVD writer recommended
-            Dim V_MMEDDRV As Boolean 'Single-core CPU is critical
+            Dim V_DUALCORE As Boolean 'Single-core CPU is critical
 
             'Now compare every single data with the Requirements (Differ by Vista-Version)
             Select Case Version
                 Case OSV.BASIC
                     V_MS = 800 '800 MHz => ok
-                    V_RAM = 32 '32 MB Grafikspeicher => ok
+                    V_VRAM = 32 '32 MB Grafikspeicher => ok
                     ' Check values sit below the texts shown to the user (19,000,000,000 bytes
                     ' against "20 GB", 500 against "512 MB", 2000 against "2048 MB"). A machine
                     ' slightly under the advertised figure therefore still passes.
                     V_HDD = 19000000000 '19 GB HDD => ok
-                    V_NET = 500 '500 MB RAM => ok
+                    V_RAM = 500 '500 MB RAM => ok
                     V_OLAUFW = False
-                    V_MMEDDRV = False
+                    V_DUALCORE = False
 
                     MSASK = "800 MHz"
                     RASK = "512 MB"
                     IDEASK = "20 GB"
                     GCASK = "32 MB<br />" & DynStrings(1)
-                    NBASK = "32 MB"
+                    VRAMASK = "32 MB"
                     CDASK = DynStrings(2)
                     SIASK = DynStrings(3)
                     MMASK = DynStrings(4)
 
                 Case OSV.PREMIUM
                     V_MS = 1000 '1 GHz CPU => ok
-                    V_RAM = 128 '128 MB VRAM => ok
+                    V_VRAM = 128 '128 MB VRAM => ok
                     V_HDD = 39000000000 '39 GB HDD => ok
-                    V_NET = 2000 '2 GB RAM => ok
+                    V_RAM = 2000 '2 GB RAM => ok
                     V_OLAUFW = False
-                    V_MMEDDRV = False
+                    V_DUALCORE = False
 
                     MSASK = "1 GHz"
                     RASK = "2048 MB"
                     IDEASK = "40 GB"
                     GCASK = "128 MB<br />" & DynStrings(1)
-                    NBASK = "128 MB"
+                    VRAMASK = "128 MB"
                     CDASK = DynStrings(2)
                     SIASK = DynStrings(3)
                     MMASK = DynStrings(4)
 
                 Case OSV.BUSINESS
                     V_MS = 1000 '1 GHz CPU => ok
-                    V_RAM = 128 '128 MB VRAM => ok 
+                    V_VRAM = 128 '128 MB VRAM => ok 
                     V_HDD = 39000000000 '39 GB HDD => ok
-                    V_NET = 1000 '1 GB RAM => ok
+                    V_RAM = 1000 '1 GB RAM => ok
                     V_OLAUFW = True
-                    V_MMEDDRV = True
+                    V_DUALCORE = True
 
                     MSASK = "1 GHz, " & DynStrings(6)
                     RASK = "1024 MB"
                     IDEASK = "40 GB"
                     GCASK = "128 MB<br />" & DynStrings(1)
-                    NBASK = "128 MB"
+                    VRAMASK = "128 MB"
                     CDASK = DynStrings(5)
                     SIASK = DynStrings(3)
                     MMASK = DynStrings(4)
 
                 Case OSV.ENTERPRISE
                     V_MS = 1000 '1 GHz CPU => ok
-                    V_RAM = 128 '128 MB VRAM => ok 
+                    V_VRAM = 128 '128 MB VRAM => ok 
                     V_HDD = 39000000000 '39 GB HDD => ok
-                    V_NET = 2000 '2 GB RAM => ok
+                    V_RAM = 2000 '2 GB RAM => ok
                     V_OLAUFW = True
-                    V_MMEDDRV = True
+                    V_DUALCORE = True
 
                     MSASK = "1 GHz, " & DynStrings(6)
                     RASK = "2048 MB"
                     IDEASK = "40 GB"
                     GCASK = "128 MB<br />" & DynStrings(1)
-                    NBASK = "128 MB"
+                    VRAMASK = "128 MB"
                     CDASK = DynStrings(5)
                     SIASK = DynStrings(3)
                     MMASK = DynStrings(4)
 
                 Case OSV.ULTIMATE
                     V_MS = 2000 '2 GHz CPU => ok
-                    V_RAM = 256 'Minimum for Aero => ok 
+                    V_VRAM = 256 'Minimum for Aero => ok 
                     V_HDD = 79000000000 '79 GB HDD => ok
-                    V_NET = 2000 '2 GB RAM => ok
+                    V_RAM = 2000 '2 GB RAM => ok
                     V_OLAUFW = True
-                    V_MMEDDRV = True
+                    V_DUALCORE = True
 
                     MSASK = "2 GHz, " & DynStrings(6)
                     RASK = "2048 MB"
                     IDEASK = "80 GB"
                     GCASK = "256 MB<br />" & DynStrings(1)
-                    NBASK = "256 MB"
+                    VRAMASK = "256 MB"
                     CDASK = DynStrings(5)
                     SIASK = DynStrings(3)
                     MMASK = DynStrings(4)
@@ -471,10 +471,10 @@ Module modVistaCheck
                 End If
 
                 'Special case: On a single-core system with Business or higher, this is Critical!
-                If V_MMEDDRV And Processor.Count = 1 And Not Processor(i).IsCore2Duo Then
+                If V_DUALCORE And Processor.Count = 1 And Not Processor(i).IsCore2Duo Then
                     SysLine = AddItem(SysLine, ICON.BAD)
                     MSLONG = DynStrings(8) & vbNewLine & vbNewLine
-                ElseIf V_MMEDDRV And Processor.Count > 1 And Processor(i).Name.Contains("Pentium(R) 4") Then
+                ElseIf V_DUALCORE And Processor.Count > 1 And Processor(i).Name.Contains("Pentium(R) 4") Then
                     SysLine = AddItem(SysLine, ICON.BAD)
                     MSLONG = DynStrings(8) & vbNewLine & vbNewLine
                 Else
@@ -515,7 +515,7 @@ Module modVistaCheck
             SysLine = SysRAM.ToString & " MB"
 
             'Is the System good? 
-            If SysRAM >= V_NET Then
+            If SysRAM >= V_RAM Then
                 SysLine = AddItem(SysLine, ICON.GOOD)
             Else
                 SysLine = AddItem(SysLine, ICON.BAD)
@@ -528,7 +528,7 @@ Module modVistaCheck
             'Now HDD! System
             SysLine = ""
             PartHTML = ""
-            Dim Availate As Boolean = False
+            Dim HDDProper As Boolean = False
             Dim HDDLong As String = ""
             For i As Integer = 0 To HardDisk.Count - 1
                 ' Disks reporting size 0, and any whose caption contains "usb" in any case, are
@@ -541,7 +541,7 @@ Module modVistaCheck
                     'Is the System good? 
                     If HardDisk(i).Size >= V_HDD Then
                         SysLine = AddItem(SysLine, ICON.GOOD)
-                        Availate = True
+                        HDDProper = True
                     Else
                         SysLine = AddItem(SysLine, ICON.BAD)
                         HDDLong = MLng.GetLine("012", IDEASK) & vbNewLine & vbNewLine
@@ -554,7 +554,7 @@ Module modVistaCheck
 
             ' The disk long text appears only when no listed disk passed. HDDLong keeps just the
             ' last failing disk's message.
-            If Availate = False Then
+            If HDDProper = False Then
                 Longtext &= HDDLong
             End If
 
@@ -564,8 +564,8 @@ Module modVistaCheck
             'GPU START
             SysLine = ""
             PartHTML = ""
-            Dim GFXLANG As String = "" 'LongText
-            Dim GFXBad As Boolean = False
+            Dim GFXLong As String = "" 'LongText
+            Dim GFXProper As Boolean = False
             For i As Integer = 0 To GraphicCard.Count - 1
                 'Unfortunately we get the Information about every Adapter, which lives on this PC...
                 'Not primary adapter? Then go to next device
@@ -578,27 +578,26 @@ Module modVistaCheck
 
                 'Is the System good? 
                 If GraphicCard(i).IsDX9Ready Then
-                    If GraphicCard(i).MemorySize >= V_RAM Then
+                    If GraphicCard(i).MemorySize >= V_VRAM Then
                         SysLine = AddItem(SysLine, ICON.GOOD)
-                        ' Despite the name, GFXBad turns True when an adapter passes. The graphics
-                        ' long text is then added only when no primary adapter passed, and it
-                        ' holds just the last failure's message.
-                        GFXBad = True
+                        ' The graphics long text is added only when no primary adapter passed,
+                        ' and it holds just the last failure's message.
+                        GFXProper = True
                     Else
                         SysLine = AddItem(SysLine, ICON.BAD)
-                        GFXLANG = MLng.GetLine("015", NBASK) & vbNewLine & vbNewLine
+                        GFXLong = MLng.GetLine("015", VRAMASK) & vbNewLine & vbNewLine
                     End If
                 Else
                     SysLine = AddItem(SysLine, ICON.BAD)
-                    GFXLANG = MLng.GetLine("016") & vbNewLine & vbNewLine
+                    GFXLong = MLng.GetLine("016") & vbNewLine & vbNewLine
                 End If
 
                 'Move HTML
                 PartHTML &= SysLine
             Next
 
-            If GFXBad = False Then
-                Longtext &= GFXLANG
+            If GFXProper = False Then
+                Longtext &= GFXLong
             End If
 
             Dim GPUOUT As String = PartHTML
@@ -650,7 +649,7 @@ Module modVistaCheck
                 End If
             End If
 
-            Dim NBOUT As String = PartHTML
+            Dim CDOUT As String = PartHTML
 
             'Now Network! System
             SysLine = ""
@@ -781,7 +780,7 @@ Module modVistaCheck
             HTMLOut.Append("<tr>")
             HTMLOut.Append("<td><span class=""beschriftung"">" & HTMLStrings(6) & "</span></td>")
             HTMLOut.Append("<td>" & CDASK & "</td>")
-            HTMLOut.Append("<td>" & NBOUT & "</td>")
+            HTMLOut.Append("<td>" & CDOUT & "</td>")
             If Language = LNG.GERMAN Then
                 HTMLOut.Append("<td><span class=""preisvergleich""><a href=""http://www.pricecompare.example/preisvergleich/DVD%20Brenner/YToyOntpOjA7YTo0OntzOjY6InJlZl9pZCI7czoyOiIxMyI7czoyOiJvciI7czoyOiIxMSI7czoxMjoia2F0ZWdvcmllX2lkIjtzOjI6IjQ3IjtzOjU6InNlaXRlIjtzOjE2OiJwcm9kdWt0a2F0ZWdvcmllIjt9aToxO3M6MzI6IjA5NWU0NzNlY2Q0NTc2NzViM2NhMTdkN2FhMzBiNjQwIjt9"" target=""_blank""><img src=""suche.gif"" alt=""" & DynStrings(13) & """ border=""0"" title=""" & DynStrings(13) & """ /></a></span></td>")
             End If
